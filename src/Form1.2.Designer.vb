@@ -1,0 +1,53 @@
+Partial Class Form
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Piece_30 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_29 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_28 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_27 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_26 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_25 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_39 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_38 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_37 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_36 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_35 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_34 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_33 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_47 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_46 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_45 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_44 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_43 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_42 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_41 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_55 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_54 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_53 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_52 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_51 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_50 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_49 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_63 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_62 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_61 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_60 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_59 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_58 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_57 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_71 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_70 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_69 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_68 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_67 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_66 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_65 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_79 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_78 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_77 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_76 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_75 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_74 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_73 As System.Windows.Forms.PictureBox
+    Friend WithEvents Piece_87 As System.Windows.Forms.PictureBox
+End Class
