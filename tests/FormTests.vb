@@ -1,0 +1,138 @@
+Imports System.Reflection
+Imports Main_Form = WindowsApplication1.Form
+
+''' <summary>
+''' Each test drives the program's own window: the default instance, shown on a thread of its own,
+''' with clicks raised on its controls and the dialogs answered through their own buttons.
+''' </summary>
+Public Class FormTests
+
+    Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+
+    ' Runs a job against the shown default instance on an STA thread, which owns its message loop.
+    Private Shared Sub With_Form(Job As Action(Of Main_Form))
+        Dim Failure As Exception = Nothing
+        Dim Worker As New Threading.Thread(Sub()
+                                     Dim Shown = WindowsApplication1.My.MyProject.Forms.Form
+                                     Try
+                                         Shown.Show()
+                                         Job(Shown)
+                                     Catch Ex As Exception
+                                         Failure = Ex
+                                     Finally
+                                         Shown.Dispose()
+                                     End Try
+                                 End Sub)
+        Worker.SetApartmentState(Threading.ApartmentState.STA)
+        Worker.Start() : Worker.Join()
+        If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
+    End Sub
+
+    Private Shared Function Cell(Shown As Main_Form, Number As Integer) As PictureBox
+        Return CType(GetType(Main_Form).GetProperty("Piece_" & Number, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Shown), PictureBox)
+    End Function
+
+    Private Shared Function Palette(Shown As Main_Form, Number As Integer) As PictureBox
+        Return CType(GetType(Main_Form).GetProperty("Sel_Piece_" & Number, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Shown), PictureBox)
+    End Function
+
+    Private Shared Sub Click(Box As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Box, {EventArgs.Empty})
+    End Sub
+
+    ' The index of the piece image a box shows, told apart by the colour of its middle.
+    Private Shared Function Piece_Shown(Shown As Main_Form, Box As PictureBox) As Integer
+        Dim Colour = CType(Box.Image, Bitmap).GetPixel(16, 16)
+        Return Enumerable.Range(0, 9).Single(Function(Index) CType(Shown.Pieces.Images(Index), Bitmap).GetPixel(16, 16) = Colour)
+    End Function
+
+    Private Shared Function Cell_Numbers() As IEnumerable(Of Integer)
+        Return Enumerable.Range(1, 87).Where(Function(Number) Number Mod 8 <> 0)
+    End Function
+
+    ' Answers the next modal window, once it is open, as a user would.
+    Private Shared Sub Answer_Next_Window(Reply As Action(Of Form))
+        Dim Tick As New Timer With {.Interval = 100}
+        AddHandler Tick.Tick, Sub()
+                                  Dim Modal = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(Open) Open.Modal)
+                                  If Modal Is Nothing Then Return
+                                  Tick.Stop()
+                                  Reply(Modal)
+                              End Sub
+        Tick.Start()
+    End Sub
+
+    Private Shared Sub Choose_File(File_Name As String)
+        Answer_Next_Window(Sub(Dialog)
+                               Dialog.Controls.OfType(Of ComboBox).First(Function(Box) Box.GetType() Is GetType(ComboBox) AndAlso Box.DropDownStyle = ComboBoxStyle.DropDown).Text = File_Name
+                               Dialog.Controls.OfType(Of Button).First(Function(Button) Button.Text = "Open").PerformClick()
+                           End Sub)
+    End Sub
+
+    Private Shared Sub Cancel_File()
+        Answer_Next_Window(Sub(Dialog) Dialog.Controls.OfType(Of Button).First(Function(Button) Button.Text = "Cancel").PerformClick())
+    End Sub
+
+    ' Presses OK on the next message box and hands back its caption and text.
+    Private Shared Function Read_Message() As String()
+        Dim Seen(1) As String
+        Answer_Next_Window(Sub(Box)
+                               Seen(0) = Box.Text
+                               Seen(1) = CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
+                               Box.Controls.OfType(Of Button).First(Function(Button) Button.Text = "OK").PerformClick()
+                           End Sub)
+        Return Seen
+    End Function
+
+    ' A round file whose cells hold every code and the separators 255.
+    Private Function Make_Round_File(Codes As Byte()) As String
+        Dim Round(87) As Byte
+        For Index = 0 To 87
+            Round(Index) = If((Index + 1) Mod 8 = 0, CByte(255), Codes(Index Mod Codes.Length))
+        Next
+        Dim File_Name = Path.Combine(Folder, "round.bin")
+        File.WriteAllBytes(File_Name, Round)
+        Return File_Name
+    End Function
+
+    Private Function Make_ROM() As String
+        Dim ROM = Enumerable.Range(0, 600).Select(Function(Index) CByte(Index Mod 251)).ToArray()
+        Dim File_Name = Path.Combine(Folder, "image.rom")
+        File.WriteAllBytes(File_Name, ROM)
+        Return File_Name
+    End Function
+
+    <Fact>
+    Public Sub Window_opens_with_English_texts_and_a_cleared_board()
+        With_Form(Sub(Shown)
+                      Assert.Equal(WindowsApplication1.text_English.About_Title, Shown.Text)
+                      Assert.Equal({"File", "Open File", "Open ROM", "Save Data", "About"}, {Shown.Menu_File.Text, Shown.Menu_Open_File.Text, Shown.Menu_Open_ROM.Text, Shown.Menu_Save.Text, Shown.Menu_About.Text})
+                      Assert.Equal("27030", Shown.Text_Data.Text)
+                      Assert.Equal("0", Shown.Drop_Round.Text)
+                      Assert.All(Enumerable.Range(1, 88), Sub(Index) Assert.Equal(If(Index Mod 8 = 0, 255, 0), CInt(Shown.Hex_Pieces(Index))))
+                      Assert.False(Shown.Menu_Save.Enabled)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Palette_click_shows_and_selects_that_piece()
+        With_Form(Sub(Shown)
+                      Click(Palette(Shown, 4))
+                      Assert.Equal(3, Piece_Shown(Shown, Shown.Sel_Piece))
+                      Assert.Equal(3, Shown.Piece_Select)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Painting_each_piece_stores_its_code_and_shows_it()
+        With_Form(Sub(Shown)
+                      Dim Numbers = Cell_Numbers().Take(9).ToArray()
+                      For Piece = 1 To 9
+                          Click(Palette(Shown, Piece)) : Click(Cell(Shown, Numbers(Piece - 1)))
+                      Next
+                      Assert.Equal({0, 2, 4, 6, 8, 10, 12, 14, 18}, Numbers.Select(Function(Number) CInt(Shown.Hex_Pieces(Number))))
+                      Assert.Equal(Enumerable.Range(0, 9), Numbers.Select(Function(Number) Piece_Shown(Shown, Cell(Shown, Number))))
+                  End Sub)
+    End Sub
+
+End Class
