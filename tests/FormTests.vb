@@ -6,8 +6,13 @@ Imports Main_Form = WindowsApplication1.Form
 ''' with clicks raised on its controls and the dialogs answered through their own buttons.
 ''' </summary>
 Public Class FormTests
+    Implements IDisposable
 
     Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Folder, True)
+    End Sub
 
     ' Runs a job against the shown default instance on an STA thread, which owns its message loop.
     Private Shared Sub With_Form(Job As Action(Of Main_Form))
@@ -84,19 +89,28 @@ Public Class FormTests
         Return Seen
     End Function
 
-    ' A round file whose cells hold every code and the separators 255.
+    ' A round file whose cells take the codes in turn, each run of seven followed by 255.
     Private Function Make_Round_File(Codes As Byte()) As String
-        Dim Round(87) As Byte
-        For Index = 0 To 87
-            Round(Index) = If((Index + 1) Mod 8 = 0, CByte(255), Codes(Index Mod Codes.Length))
+        Dim Round = Enumerable.Repeat(CByte(255), 88).ToArray()
+        Dim Numbers = Cell_Numbers().ToArray()
+        For Index = 0 To Numbers.Length - 1
+            Round(Numbers(Index) - 1) = Codes(Index Mod Codes.Length)
         Next
         Dim File_Name = Path.Combine(Folder, "round.bin")
         File.WriteAllBytes(File_Name, Round)
         Return File_Name
     End Function
 
+    ' Round 3 of a ROM whose rounds start at hexadecimal offset 1A: position 1A + 88 x 3, counted from 0.
+    Private Const Round_3_Start As Integer = &H1A + 88 * 3
+
+    Private Shared Sub Open_ROM_Round_3(Shown As Main_Form, File_Name As String)
+        Shown.Text_Data.Text = "1A" : Shown.Drop_Round.Text = "3"
+        Choose_File(File_Name) : Shown.Menu_Open_ROM.PerformClick()
+    End Sub
+
     Private Function Make_ROM() As String
-        Dim ROM = Enumerable.Range(0, 600).Select(Function(Index) CByte(Index Mod 251)).ToArray()
+        Dim ROM = Enumerable.Range(0, 600).Select(Function(Index) CByte(Index Mod 20)).ToArray()
         Dim File_Name = Path.Combine(Folder, "image.rom")
         File.WriteAllBytes(File_Name, ROM)
         Return File_Name
@@ -132,6 +146,92 @@ Public Class FormTests
                       Next
                       Assert.Equal({0, 2, 4, 6, 8, 10, 12, 14, 18}, Numbers.Select(Function(Number) CInt(Shown.Hex_Pieces(Number))))
                       Assert.Equal(Enumerable.Range(0, 9), Numbers.Select(Function(Number) Piece_Shown(Shown, Cell(Shown, Number))))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Clear_Board_sets_every_cell_to_piece_0_and_the_separators_to_255()
+        With_Form(Sub(Shown)
+                      Click(Palette(Shown, 6)) : Click(Cell(Shown, 1)) : Click(Cell(Shown, 87))
+                      Shown.Hex_Pieces(8) = 7
+                      Shown.Button_Clear.PerformClick()
+                      Assert.All(Enumerable.Range(1, 88), Sub(Index) Assert.Equal(If(Index Mod 8 = 0, 255, 0), CInt(Shown.Hex_Pieces(Index))))
+                      Assert.All(Cell_Numbers(), Sub(Number) Assert.Equal(0, Piece_Shown(Shown, Cell(Shown, Number))))
+                      Assert.Equal(0, Shown.Piece_Select)
+                      Assert.Equal(0, Piece_Shown(Shown, Shown.Sel_Piece))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Open_File_reads_every_code_onto_the_board_and_enables_saving()
+        Dim Codes As Byte() = {0, 2, 4, 6, 8, 10, 12, 14, 18, 16, 1, 255, 19}
+        Dim File_Name = Make_Round_File(Codes)
+        With_Form(Sub(Shown)
+                      Choose_File(File_Name) : Shown.Menu_Open_File.PerformClick()
+                      Dim Round = File.ReadAllBytes(File_Name)
+                      Assert.All(Cell_Numbers(), Sub(Number) Assert.Equal(Round(Number - 1), Shown.Hex_Pieces(Number)))
+                      Dim Pieces_Shown = Cell_Numbers().Take(Codes.Length).Select(Function(Number) Piece_Shown(Shown, Cell(Shown, Number)))
+                      Assert.Equal({0, 1, 2, 3, 4, 5, 6, 7, 8, 0, 0, 0, 0}, Pieces_Shown)
+                      Assert.True(Shown.Menu_Save.Enabled)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Cancelling_Open_File_leaves_the_board_as_it_was()
+        With_Form(Sub(Shown)
+                      Click(Palette(Shown, 2)) : Click(Cell(Shown, 5))
+                      Dim Before = Shown.Hex_Pieces.ToArray()
+                      Cancel_File() : Shown.Menu_Open_File.PerformClick()
+                      Assert.Equal(Before, Shown.Hex_Pieces)
+                      Assert.Equal(1, Piece_Shown(Shown, Cell(Shown, 5)))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Open_ROM_reads_the_round_block_at_the_hexadecimal_offset()
+        Dim File_Name = Make_ROM()
+        Dim ROM = File.ReadAllBytes(File_Name)
+        With_Form(Sub(Shown)
+                      Open_ROM_Round_3(Shown, File_Name)
+                      Assert.All(Cell_Numbers(), Sub(Number) Assert.Equal(ROM(Round_3_Start + Number - 1), Shown.Hex_Pieces(Number)))
+                      Assert.Equal(5, Piece_Shown(Shown, Cell(Shown, 1)))
+                      Assert.True(Shown.Menu_Save.Enabled)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_Data_writes_the_round_file_back()
+        Dim File_Name = Make_Round_File({2})
+        With_Form(Sub(Shown)
+                      Choose_File(File_Name) : Shown.Menu_Open_File.PerformClick()
+                      Click(Palette(Shown, 9)) : Click(Cell(Shown, 87))
+                      Dim Message = Read_Message() : Shown.Menu_Save.PerformClick()
+                      Assert.Equal(Shown.Hex_Pieces.Skip(1), File.ReadAllBytes(File_Name))
+                      Assert.Equal(18, File.ReadAllBytes(File_Name)(86))
+                      Assert.Equal({WindowsApplication1.text_English.Save_Title, WindowsApplication1.text_English.Save_Text}, Message)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_Data_after_Open_ROM_changes_only_the_cells_of_that_round()
+        Dim File_Name = Make_ROM()
+        Dim Expected = File.ReadAllBytes(File_Name)
+        With_Form(Sub(Shown)
+                      Open_ROM_Round_3(Shown, File_Name)
+                      Shown.Button_Clear.PerformClick()
+                      Read_Message() : Shown.Menu_Save.PerformClick()
+                  End Sub)
+        For Each Number In Cell_Numbers()
+            Expected(Round_3_Start + Number - 1) = 0
+        Next
+        Assert.Equal(Expected, File.ReadAllBytes(File_Name))
+    End Sub
+
+    <Fact>
+    Public Sub About_shows_the_version_and_credits()
+        With_Form(Sub(Shown)
+                      Dim Message = Read_Message() : Shown.Menu_About.PerformClick()
+                      Assert.Equal({WindowsApplication1.text_English.About_Title, WindowsApplication1.text_English.About_Text}, Message)
                   End Sub)
     End Sub
 
