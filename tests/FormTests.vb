@@ -17,17 +17,18 @@ Public Class FormTests
     ' Runs a job against the shown default instance on an STA thread, which owns its message loop.
     Private Shared Sub With_Form(Job As Action(Of Main_Form))
         Dim Failure As Exception = Nothing
-        Dim Worker As New Threading.Thread(Sub()
-                                     Dim Shown = WindowsApplication1.My.MyProject.Forms.Form
-                                     Try
-                                         Shown.Show()
-                                         Job(Shown)
-                                     Catch Ex As Exception
-                                         Failure = Ex
-                                     Finally
-                                         Shown.Dispose()
-                                     End Try
-                                 End Sub)
+        Dim Worker As New Threading.Thread(
+            Sub()
+                Dim Shown = WindowsApplication1.My.MyProject.Forms.Form
+                Try
+                    Shown.Show()
+                    Job(Shown)
+                Catch Ex As Exception
+                    Failure = Ex
+                Finally
+                    Shown.Dispose()
+                End Try
+            End Sub)
         Worker.SetApartmentState(Threading.ApartmentState.STA)
         Worker.Start() : Worker.Join()
         If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
