@@ -6,13 +6,14 @@ Partial Public Class Form
     Private Sub Menu_Open_ROM_Click(sender As Object, e As EventArgs) Handles Menu_Open_ROM.Click
 
         If Open_File.ShowDialog <> System.Windows.Forms.DialogResult.Cancel Then
-            FileOpen(1, Open_File.FileName, OpenMode.Binary, OpenAccess.Read)
             ' The "&H" prefix makes CInt parse the box as hexadecimal, so the text must hold hex
             ' digits only, with no prefix of its own. The result is an Integer, which limits the
             ' base to the Int32 range.
             ROM_Offset = CInt("&H" & Text_Data.Text)
             ' The round number counts from 0, and each round occupies 88 bytes after the base.
             Round_Offset = CLng(Drop_Round.Text)
+            ' The boxes are read before FileOpen, so a conversion error leaves no file open.
+            FileOpen(1, Open_File.FileName, OpenMode.Binary, OpenAccess.Read)
             ' FileGet positions are 1-based in Binary mode, so ROM_Offset + i reads zero-based
             ' byte i - 1 of the round block. For example, with a base of &H1000 and round 2, the
             ' first read is at position &H1000 + 1 + 176, which is zero-based byte &H10B0. Each
@@ -110,13 +111,13 @@ Partial Public Class Form
             ' File number 1 is hard-coded, so it must be closed here before anything else opens
             ' that number.
             FileClose(1)
-        End If
 
-        Menu_Save.Enabled = True
-        ' Marks that the loaded data came from a ROM image, so saving writes back in the same
-        ' layout.
-        Save_Mode = "ROM"
-        Call Load_Pieces()
+            Menu_Save.Enabled = True
+            ' Marks that the loaded data came from a ROM image, so saving writes back in the same
+            ' layout.
+            Save_Mode = "ROM"
+            Call Load_Pieces()
+        End If
     End Sub
 
     'Form overrides dispose to clean up the component list.

@@ -98,15 +98,14 @@ Partial Public Class Form
 
             FileClose(1)
 
+            ' Cancel skips these three steps, so the board and the save mode stay as they were.
+            Menu_Save.Enabled = True
+
+            Save_Mode = "File"
+
+            code_Pieces.Load_Pieces()
+
         End If
-
-        ' These three steps run whether or not a file was chosen. After Cancel, Save_Mode is still
-        ' "File" and Load_Pieces sees the array as it was before.
-        Menu_Save.Enabled = True
-
-        Save_Mode = "File"
-
-        code_Pieces.Load_Pieces()
 
     End Sub
 

@@ -73,10 +73,11 @@ Module code_Pieces
     ''' <summary>
     ''' Redraws every board cell from Form.Hex_Pieces. Cells run 1 to 7, 9 to 15 and so on up to 81
     ''' to 87, which is 77 cells in all. Index 0 and the multiples of 8 are never read or drawn.
-    ''' Each step goes through Form.Piece_Select, so when this sub returns it holds the index for
-    ''' cell 87.
+    ''' Each step goes through Form.Piece_Select, so the piece the user chose is kept aside and put
+    ''' back at the end.
     ''' </summary>
     Public Sub Load_Pieces()
+        Dim Chosen_Piece = Form.Piece_Select
         ' In each line the order matters. The code must be in Hex_Piece_Number before the lookup,
         ' and the image is read only after Piece_Select is set. Form.Pieces must hold at least
         ' nine images in index order; for example, code 18 gives index 8 and Images(8).
@@ -159,6 +160,7 @@ Module code_Pieces
         Hex_Piece_Number = Form.Hex_Pieces(85) : Select_The_Hex_Piece() : Form.Piece_85.Image = Form.Pieces.Images(Form.Piece_Select)
         Hex_Piece_Number = Form.Hex_Pieces(86) : Select_The_Hex_Piece() : Form.Piece_86.Image = Form.Pieces.Images(Form.Piece_Select)
         Hex_Piece_Number = Form.Hex_Pieces(87) : Select_The_Hex_Piece() : Form.Piece_87.Image = Form.Pieces.Images(Form.Piece_Select)
+        Form.Piece_Select = Chosen_Piece
     End Sub
 
 End Module

@@ -15,12 +15,15 @@ Public Class FormTests
     End Sub
 
     ' Runs a job against the shown default instance on an STA thread, which owns its message loop.
-    Private Shared Sub With_Form(Job As Action(Of Main_Form))
+    ' The file dialog starts in this test's folder: Mono's would start in the last test's deleted
+    ' folder, fall back to a missing Desktop and stop on a message box.
+    Private Sub With_Form(Job As Action(Of Main_Form))
         Dim Failure As Exception = Nothing
         Dim Worker As New Threading.Thread(
             Sub()
                 Dim Shown = WindowsApplication1.My.MyProject.Forms.Form
                 Try
+                    Shown.Open_File.InitialDirectory = Folder
                     Shown.Show()
                     Job(Shown)
                 Catch Ex As Exception
@@ -168,21 +171,26 @@ Public Class FormTests
         Dim Codes As Byte() = {0, 2, 4, 6, 8, 10, 12, 14, 18, 16, 1, 255, 19}
         Dim File_Name = Make_Round_File(Codes)
         With_Form(Sub(Shown)
+                      Click(Palette(Shown, 2))
                       Choose_File(File_Name) : Shown.Menu_Open_File.PerformClick()
                       Dim Round = File.ReadAllBytes(File_Name)
                       Assert.All(Cell_Numbers(), Sub(Number) Assert.Equal(Round(Number - 1), Shown.Hex_Pieces(Number)))
                       Dim Pieces_Shown = Cell_Numbers().Take(Codes.Length).Select(Function(Number) Piece_Shown(Shown, Cell(Shown, Number)))
                       Assert.Equal({0, 1, 2, 3, 4, 5, 6, 7, 8, 0, 0, 0, 0}, Pieces_Shown)
                       Assert.True(Shown.Menu_Save.Enabled)
+                      Click(Cell(Shown, 1))
+                      Assert.Equal(2, Shown.Hex_Pieces(1))
                   End Sub)
     End Sub
 
     <Fact>
-    Public Sub Cancelling_Open_File_leaves_the_board_as_it_was()
+    Public Sub Cancelling_either_open_leaves_the_board_as_it_was_and_saving_off()
         With_Form(Sub(Shown)
                       Click(Palette(Shown, 2)) : Click(Cell(Shown, 5))
                       Dim Before = Shown.Hex_Pieces.ToArray()
                       Cancel_File() : Shown.Menu_Open_File.PerformClick()
+                      Cancel_File() : Shown.Menu_Open_ROM.PerformClick()
+                      Assert.False(Shown.Menu_Save.Enabled)
                       Assert.Equal(Before, Shown.Hex_Pieces)
                       Assert.Equal(1, Piece_Shown(Shown, Cell(Shown, 5)))
                   End Sub)
@@ -193,6 +201,8 @@ Public Class FormTests
         Dim File_Name = Make_ROM()
         Dim ROM = File.ReadAllBytes(File_Name)
         With_Form(Sub(Shown)
+                      Shown.Text_Data.Text = ""
+                      Choose_File(File_Name) : Assert.Throws(Of InvalidCastException)(Sub() Shown.Menu_Open_ROM.PerformClick())
                       Open_ROM_Round_3(Shown, File_Name)
                       Assert.All(Cell_Numbers(), Sub(Number) Assert.Equal(ROM(Round_3_Start + Number - 1), Shown.Hex_Pieces(Number)))
                       Assert.Equal(5, Piece_Shown(Shown, Cell(Shown, 1)))
@@ -219,6 +229,7 @@ Public Class FormTests
         Dim Expected = File.ReadAllBytes(File_Name)
         With_Form(Sub(Shown)
                       Open_ROM_Round_3(Shown, File_Name)
+                      Cancel_File() : Shown.Menu_Open_File.PerformClick()
                       Shown.Button_Clear.PerformClick()
                       Read_Message() : Shown.Menu_Save.PerformClick()
                   End Sub)
