@@ -1,8 +1,6 @@
 Partial Public Class Form
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private Sub Menu_Open_ROM_Click(sender As Object, e As EventArgs) Handles Menu_Open_ROM.Click
 
         If Open_File.ShowDialog <> System.Windows.Forms.DialogResult.Cancel Then
